@@ -65,13 +65,13 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>
-        ''' The rows are read at once, so that no SQLite command stays open after the call.
+        ''' The rows are read at once, so that no SQLite command stays open after the call. They
+        ''' are read through an adapter, which, like Jet's reader, reports no key columns: with a
+        ''' key, DataTable.Load would merge rows that share it.
         ''' </summary>
         Public Function ExecuteReader() As OleDbDataReader
             Dim table As New DataTable
-            Using command As SqliteCommand = ToSqlite(), reader As SqliteDataReader = command.ExecuteReader()
-                table.Load(reader)
-            End Using
+            Call New OleDbDataAdapter(Me).Fill(table)
             Return New OleDbDataReader(table.CreateDataReader())
         End Function
 
