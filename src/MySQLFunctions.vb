@@ -355,7 +355,7 @@ Public Class MySQLFunctions
                         textgroupstring = ""
                     End If
 
-                    HoleStringLPDG = HoleStringLPDG & areaString.ToString & catalogstring.ToString & textgroupstring.ToString & gliederungsstring.ToString & textString.ToString
+                    HoleStringLPDG = HoleStringLPDG & areaString & catalogstring & textgroupstring & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLPDG = HoleStringLPDG & " (S. " & dt.Rows(i)("LPD_Seite").ToString() & ")"
                     End If
@@ -503,7 +503,7 @@ Public Class MySQLFunctions
                         textgroupstring = ""
                     End If
 
-                    HoleStringLPBL = HoleStringLPBL & areaString.ToString & catalogstring.ToString & textgroupstring.ToString & gliederungsstring.ToString & textString.ToString
+                    HoleStringLPBL = HoleStringLPBL & areaString & catalogstring & textgroupstring & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLPBL = HoleStringLPBL & " (S. " & dt.Rows(i)("LPBA_Seite").ToString() & ")"
                     End If
@@ -710,7 +710,7 @@ Public Class MySQLFunctions
                         textgroupstring = textgroupstring & vbCrLf
                     End If
 
-                    HoleStringLP = HoleStringLP & areaString.ToString & catalogstring.ToString & textgroupstring.ToString & gliederungsstring.ToString & textString.ToString
+                    HoleStringLP = HoleStringLP & areaString & catalogstring & textgroupstring & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLP = HoleStringLP & " (S. " & dt.Rows(i)("LPGT_Seite").ToString() & ")"
                     End If
