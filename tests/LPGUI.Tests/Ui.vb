@@ -31,4 +31,16 @@ Public Module Ui
                                                                  End Sub)
         Return captions
     End Function
+
+    ''' <summary>
+    ''' Shows a new search window in the mode given, as the start window does, and closes the demo
+    ''' notice that its Load shows.
+    ''' </summary>
+    Public Function ShowSearch(ByVal suchArt As String) As Form_LPSuche
+        MySQLFunctions.suchArt = suchArt
+        Dim search As New Form_LPSuche
+        CloseMessageBox()
+        search.Show()
+        Return search
+    End Function
 End Module
