@@ -121,7 +121,7 @@ Public Class MySQLFunctions
         Catch ex As Exception
         Finally
             command.Dispose()
-            dt.Dispose()
+            ds.Dispose()
         End Try
 
     End Sub
