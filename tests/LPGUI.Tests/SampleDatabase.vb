@@ -6,17 +6,24 @@ Imports Mono.Data.Sqlite
 ''' once for all tests, which run one after another in this collection.
 ''' </summary>
 Public Class SampleDatabase
-    Public ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "LPGUI.Tests-" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly file As String = Path.Combine(Path.GetTempPath(), "LPGUI.Tests-" & Guid.NewGuid.ToString("N"), "LP.db")
 
     Public Sub New()
-        Directory.CreateDirectory(Folder)
-        Using conn As New SqliteConnection("Data Source=" & Path.Combine(Folder, "LP.db"))
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        Execute(IO.File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LP.sql")))
+        AppDomain.CurrentDomain.SetData("DataDirectory", Path.GetDirectoryName(file))
+    End Sub
+
+    ''' <summary>
+    ''' Runs a script of SQL statements on the database, beside the program's own calls.
+    ''' </summary>
+    Public Sub Execute(ByVal sql As String)
+        Using conn As New SqliteConnection("Data Source=" & file)
             conn.Open()
-            Using cmd As New SqliteCommand(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LP.sql")), conn)
+            Using cmd As New SqliteCommand(sql, conn)
                 cmd.ExecuteNonQuery()
             End Using
         End Using
-        AppDomain.CurrentDomain.SetData("DataDirectory", Folder)
     End Sub
 End Class
 
