@@ -1,7 +1,7 @@
 ' Stand-in for the Jet OLE DB provider (System.Data.OleDb), which Mono does not implement and for
 ' which no Jet engine exists on Linux. It is compiled into LPGUI under the framework's namespace,
-' so MySQLFunctions uses it unchanged, holds only the members that MySQLFunctions calls, and hands
-' the work on to SQLite through Mono.Data.Sqlite.
+' so MySQLFunctions uses it unchanged, holds only the members that MySQLFunctions calls (and those
+' DbDataReader requires), and hands the work on to SQLite through Mono.Data.Sqlite.
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -75,6 +75,7 @@ Namespace Global.System.Data.OleDb
             Return New OleDbDataReader(table.CreateDataReader())
         End Function
 
+        ' Each call disposes the SQLite objects it made, so nothing is left to free here.
         Public Sub Dispose()
         End Sub
     End Class
