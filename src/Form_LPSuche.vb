@@ -125,10 +125,10 @@ Public Class Form_LPSuche
                 strSQL = strSQL & " WHERE LP_BEREICHE.LPB_Art like 'LP' ORDER BY LPB_ObjectID"
             Case "LPDGV"
                 strSQL = " SELECT Distinct (LP_BEREICHE.LPB_ObjectID) AS LPB_ObjectID, LP_BEREICHE.LPB_Bezeichnung"
-                strSQL = strSQL & " FROM LP_BILDUNGSAUFGABEN INNER JOIN "
+                strSQL = strSQL & " FROM LP_DIDAKTIK INNER JOIN "
                 strSQL = strSQL & " ((LP_GLIEDERUNG INNER JOIN LP_BEREICHE ON LP_GLIEDERUNG.LPG_FK_LPB = LP_BEREICHE.LPB_ObjectID) "
                 strSQL = strSQL & " INNER JOIN LP_SUBBEREICHE ON LP_GLIEDERUNG.LPG_FK_LPSB = LP_SUBBEREICHE.LPSB_ObjectID) "
-                strSQL = strSQL & " ON LP_BILDUNGSAUFGABEN.LPBA_FK_LPG = LP_GLIEDERUNG.LPG_ObjectID"
+                strSQL = strSQL & " ON LP_DIDAKTIK.LPD_FK_LPG = LP_GLIEDERUNG.LPG_ObjectID"
                 strSQL = strSQL & " WHERE LP_BEREICHE.LPB_Art like 'LPV' ORDER BY LPB_ObjectID"
             Case Else
                 If InStr(suchArt, "gesetz") > 0 Or InStr(suchArt, "verordnung") > 0 Then

@@ -145,7 +145,8 @@ INSERT INTO LP_GLIEDERUNG VALUES
     (20, 8, 14, 'L1'),
     (21, 9, 15, '§ 3 Aufnahmsvoraussetzungen'),
     (22, 9, 16, '§ 17 Unterrichtsarbeit'),
-    (23, 9, 16, '§ 18 Leistungsbeurteilung');
+    (23, 9, 16, '§ 18 Leistungsbeurteilung'),
+    (24, 5, 9, 'Mengen erfahren:');
 
 -- Texts are stored as they stand in the printed source: a hyphen between two small letters is a
 -- word broken at a line end, and a line that starts with "-" is a list item.
@@ -182,7 +183,8 @@ INSERT INTO LP_DIDAKTIK VALUES
     (1, 7, 'Der Leseunterricht knüpft an die Erfahrungen der Kinder an.', 40),
     (2, 7, 'Regelmäßiges Vorlesen weckt die Freude am Lesen.', 41),
     (3, 8, 'Zahlen werden an konkreten Mengen erfahren.', 44),
-    (4, 15, 'Sprachförderung geschieht im Spiel und in Alltagssituationen.', 6);
+    (4, 15, 'Sprachförderung geschieht im Spiel und in Alltagssituationen.', 6),
+    (5, 24, 'Mengen werden beim Spielen gelegt und verglichen.', 15);
 
 -- Bildungs- und Lehraufgaben: LPBL (Volksschule) and LPBLV (Vorschule)
 INSERT INTO LP_BILDUNGSAUFGABEN VALUES

@@ -52,4 +52,13 @@ Public Class SearchModeTests
             Assert.EndsWith(vbCrLf & vbCrLf & bezug, search.txtResult.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DidacticVorschuleListsTheSubjectsOfItsOwnTexts()
+        Using search = ShowSearch("LPDGV")
+            search.cboGegenstand.SelectedIndex = search.cboGegenstand.FindStringExact("Mengen und Formen")
+            search.Suche()
+            Assert.Contains("Mengen werden beim Spielen gelegt und verglichen.", search.txtResult.Text)
+        End Using
+    End Sub
 End Class
