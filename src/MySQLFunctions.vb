@@ -63,11 +63,11 @@ Public Class MySQLFunctions
             dv = dt.DefaultView
             bs.DataSource = dv
             cob.DataSource = bs
-            conn.Close()
 
         Catch ex As Exception
 
         Finally
+            conn.Close()
             command.Dispose()
             dt.Dispose()
         End Try
@@ -92,12 +92,12 @@ Public Class MySQLFunctions
             dv = dt.DefaultView
             bs.DataSource = dv
             lb.DataSource = bs
-            conn.Close()
 
 
         Catch ex As Exception
 
         Finally
+            conn.Close()
             command.Dispose()
             dt.Dispose()
         End Try
@@ -139,9 +139,11 @@ Public Class MySQLFunctions
         conn.Open()
         comm = New OleDbCommand(Sql, conn)
 
-        InsertRow = comm.ExecuteNonQuery
-
-        conn.Close()
+        Try
+            InsertRow = comm.ExecuteNonQuery
+        Finally
+            conn.Close()
+        End Try
     End Function
 
 #End Region
@@ -153,9 +155,11 @@ Public Class MySQLFunctions
         conn.Open()
         comm = New OleDbCommand(SQL, conn)
 
-        DeleteData = comm.ExecuteNonQuery
-
-        conn.Close()
+        Try
+            DeleteData = comm.ExecuteNonQuery
+        Finally
+            conn.Close()
+        End Try
     End Function
 
 #End Region
@@ -174,7 +178,8 @@ Public Class MySQLFunctions
         Try
             aktualisiert = comm.ExecuteNonQuery
         Catch ex As Exception
-
+            conn.Close()
+            Throw
         End Try
 
         If conn.State = ConnectionState.Open Then
@@ -200,8 +205,11 @@ Public Class MySQLFunctions
         da = New OleDbDataAdapter(comm)
         ds = New DataSet
 
-        da.Fill(ds, TableName)
-        conn.Close()
+        Try
+            da.Fill(ds, TableName)
+        Finally
+            conn.Close()
+        End Try
 
         dt = ds.Tables(TableName)
 
@@ -221,8 +229,11 @@ Public Class MySQLFunctions
         da = New OleDbDataAdapter(comm)
         ds = New DataSet
 
-        da.Fill(ds, TableName)
-        conn.Close()
+        Try
+            da.Fill(ds, TableName)
+        Finally
+            conn.Close()
+        End Try
 
         dt = ds.Tables(TableName)
         Return ds

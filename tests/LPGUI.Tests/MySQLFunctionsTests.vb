@@ -37,7 +37,6 @@ Public Class MySQLFunctionsTests
         Assert.Equal(1, my.InsertRow("INSERT INTO TEST_ZAHLEN VALUES (4, 'vier', 4)"))
         Assert.Equal(2, my.UpdateData("UPDATE TEST_ZAHLEN SET TZ_Name = 'gross' WHERE TZ_Wert > 2.5"))
         Assert.Equal("3,4", my.HoleStringSelectIn("SELECT TZ_ObjectID FROM TEST_ZAHLEN WHERE TZ_Name = 'gross'", "TZ_ObjectID"))
-        Assert.Equal(0, my.UpdateData("UPDATE TEST_FEHLT SET TZ_Name = 'x'"))
         Assert.Equal(3, my.DeleteData("DELETE FROM TEST_ZAHLEN WHERE TZ_Wert > 2"))
         Assert.Equal("1", my.HoleStringSelectIn("SELECT TZ_ObjectID FROM TEST_ZAHLEN", "TZ_ObjectID"))
     End Sub
@@ -73,11 +72,20 @@ Public Class MySQLFunctionsTests
     End Sub
 
     <Fact>
-    Public Sub CloseConnectionLetsTheNextCallOpenAfterAFailedFill()
-        my.FillComboAllgemein(New ComboBox, "SELECT * FROM TEST_FEHLT")
-        Assert.Throws(Of InvalidOperationException)(Function() my.InsertRow("INSERT INTO TEST_ZAHLEN VALUES (4, 'vier', 4)"))
-
-        my.CloseConnection()
-        Assert.Equal(1, my.InsertRow("INSERT INTO TEST_ZAHLEN VALUES (4, 'vier', 4)"))
+    Public Sub AFailedCallClosesTheConnectionForTheNextCall()
+        Const fehlt As String = "SELECT * FROM TEST_FEHLT"
+        Dim failures As Action() = {
+            Sub() my.FillComboAllgemein(New ComboBox, fehlt),
+            Sub() my.FillListboxAllgemein(New ListBox, fehlt),
+            Sub() Assert.ThrowsAny(Of Exception)(Function() my.InsertRow("INSERT INTO TEST_FEHLT VALUES (1)")),
+            Sub() Assert.ThrowsAny(Of Exception)(Function() my.DeleteData("DELETE FROM TEST_FEHLT")),
+            Sub() Assert.ThrowsAny(Of Exception)(Function() my.UpdateData("UPDATE TEST_FEHLT SET TZ_Name = 'x'")),
+            Sub() Assert.ThrowsAny(Of Exception)(Function() my.SelectData(fehlt, "Fehlt")),
+            Sub() Assert.ThrowsAny(Of Exception)(Function() my.GetDataSet(fehlt, "Fehlt"))}
+        For Each failure In failures
+            failure()
+            ' SelectData opens the connection without asking whether it is already open.
+            Assert.Equal(3, my.SelectData("SELECT * FROM TEST_ZAHLEN", "Zahlen").Rows.Count)
+        Next
     End Sub
 End Class
