@@ -859,8 +859,6 @@ Public Class Form_LPSuche
         End If
     End Sub
     Private Sub changeSize()
-        Dim tmp As String = ""
-
         Dim txtResultHeight As Integer
         Dim txtResultWidth As Integer
         Dim x_Ratio As Single
@@ -883,9 +881,8 @@ Public Class Form_LPSuche
 
         ' Schrift 
         Dim cFontName As String = "Microsoft Sans Serif"
-        Dim strMessage As String = "Schriftgöße: "
         Dim intFont As Integer = 9
-        Dim intFontx1_try As Integer = 10
+        Dim intFontx1_1 As Integer = 10
         Dim intFontx1_3 As Integer = 11
         Dim intFontx1_5 As Integer = 12
 
@@ -896,7 +893,7 @@ Public Class Form_LPSuche
                 Case Is <= 1.1
                     Me.txtResult.Font = New Font(cFontName, intFont, FontStyle.Regular)
                 Case Is <= 1.3
-                    Me.txtResult.Font = New Font(cFontName, intFontx1_try, FontStyle.Regular)
+                    Me.txtResult.Font = New Font(cFontName, intFontx1_1, FontStyle.Regular)
                 Case Is <= 1.5
                     Me.txtResult.Font = New Font(cFontName, intFontx1_3, FontStyle.Regular)
                 Case Is > 1.5
@@ -963,7 +960,6 @@ Public Class Form_LPSuche
         Me.Refresh()
     End Sub
     Private Sub StartfensterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StartfensterToolStripMenuItem.Click
-        Dim objForm As Form = New FormStart
         FormStart.Show()
         Me.Close()
     End Sub
