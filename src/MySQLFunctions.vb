@@ -106,7 +106,6 @@ Public Class MySQLFunctions
 
     Public Sub FillCheckedListboxAllgemein(ByVal lb As CheckedListBox, ByVal sqlcommand As String, ByVal chklbvalue As String, ByVal chklbdisplay As String)
         Dim command As OleDbCommand = New OleDbCommand(sqlcommand, conn)
-        Dim adapter As OleDbDataAdapter = New OleDbDataAdapter(command)
         Dim ds As New DataSet
 
         Try
@@ -244,36 +243,25 @@ Public Class MySQLFunctions
 #Region "Absatzliste"
     Public Function HoleStringLPDG(ByVal SQL As String, ByVal chkgegenstand As Boolean, ByVal chkschulstufe As Boolean, ByVal chkbereich As Boolean, ByVal chkgliederungstext As Boolean, ByVal chkseitenverweis As Boolean, ByVal chkseitenverweisue As Boolean, ByVal chkgliederungsheader As Boolean) As String
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         Dim areaStringOld As String
-        Dim SubjectStringOld As String
-        Dim subjecttypStringOld As String
-        Dim catalogstringOld As String
         Dim textgroupstringOld As String
         Dim areaString As String
         Dim catalogstring As String
-        Dim SubjectString As String
         Dim textString As String
         Dim textgroupstring As String
         Dim gliederungsstring As String
-        Dim subjecttypString As String
         Dim seitenstring As String
         Dim seitenzusatz As String
         HoleStringLPDG = ""
         areaStringOld = ""
-        SubjectStringOld = ""
-        subjecttypStringOld = ""
-        catalogstringOld = ""
         textgroupstringOld = ""
         areaString = ""
         catalogstring = ""
-        SubjectString = ""
         textString = ""
         textgroupstring = ""
         gliederungsstring = ""
-        subjecttypString = ""
         seitenstring = ""
         seitenzusatz = ""
 
@@ -290,10 +278,6 @@ Public Class MySQLFunctions
 
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPD_Text").ToString) > 0 Then
-                    subjecttypStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    SubjectString = dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    catalogstringOld = dt.Rows(i)("LPST_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    subjecttypString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If i > 0 Then
                         areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
                         catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
@@ -323,7 +307,6 @@ Public Class MySQLFunctions
                     End If
 
                     areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    SubjectStringOld = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") "
                     textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
                         areaString = ""
@@ -392,34 +375,23 @@ Public Class MySQLFunctions
 
     Public Function HoleStringLPBL(ByVal SQL As String, ByVal chkgegenstand As Boolean, ByVal chkschulstufe As Boolean, ByVal chkbereich As Boolean, ByVal chkgliederungstext As Boolean, ByVal chkseitenverweis As Boolean, ByVal chkseitenverweisue As Boolean, ByVal chkgliederungsheader As Boolean) As String
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         Dim areaStringOld As String
-        Dim SubjectStringOld As String
-        Dim subjecttypStringOld As String
-        Dim catalogstringOld As String
         Dim textgroupstringOld As String
         Dim areaString As String
         Dim catalogstring As String
-        Dim SubjectString As String
         Dim textString As String
         Dim textgroupstring As String
         Dim gliederungsstring As String
-        Dim subjecttypString As String
         HoleStringLPBL = ""
         areaStringOld = ""
-        SubjectStringOld = ""
-        subjecttypStringOld = ""
-        catalogstringOld = ""
         textgroupstringOld = ""
         areaString = ""
         catalogstring = ""
-        SubjectString = ""
         textString = ""
         textgroupstring = ""
         gliederungsstring = ""
-        subjecttypString = ""
 
         Dim seitenstring As String
         Dim seitenzusatz As String
@@ -438,10 +410,6 @@ Public Class MySQLFunctions
 
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPBA_Text").ToString) > 0 Then
-                    subjecttypStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    SubjectString = dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    catalogstringOld = dt.Rows(i)("LPST_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    subjecttypString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If i > 0 Then
                         areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
                         catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
@@ -470,7 +438,6 @@ Public Class MySQLFunctions
                         seitenstring = seitenstring & dt.Rows(i)("LPBA_Seite").ToString
                     End If
                     areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    SubjectStringOld = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") "
                     textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
                         areaString = ""
@@ -540,36 +507,25 @@ Public Class MySQLFunctions
 
     Public Function HoleStringLP(ByVal SQL As String, ByVal chkgegenstand As Boolean, ByVal chkschulstufe As Boolean, ByVal chkbereich As Boolean, ByVal chkgliederungstext As Boolean, ByVal chkseitenverweis As Boolean, ByVal chkseitenverweisue As Boolean, ByVal chkgliederungsheader As Boolean) As String
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         Dim areaStringOld As String
-        Dim SubjectStringOld As String
-        Dim subjecttypStringOld As String
-        Dim catalogstringOld As String
         Dim textgroupstringOld As String
         Dim areaString As String
         Dim catalogstring As String
-        Dim SubjectString As String
         Dim textString As String
         Dim textgroupstring As String
         Dim gliederungsstring As String
-        Dim subjecttypString As String
         Dim seitenstring As String
         Dim seitenzusatz As String
         HoleStringLP = ""
         areaStringOld = ""
-        SubjectStringOld = ""
-        subjecttypStringOld = ""
-        catalogstringOld = ""
         textgroupstringOld = ""
         areaString = ""
         catalogstring = ""
-        SubjectString = ""
         textString = ""
         textgroupstring = ""
         gliederungsstring = ""
-        subjecttypString = ""
         seitenstring = ""
         seitenzusatz = ""
         Dim j As Integer
@@ -586,10 +542,6 @@ Public Class MySQLFunctions
 
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPGT_Text").ToString) > 0 Then
-                    subjecttypStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    SubjectString = dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    catalogstringOld = dt.Rows(i)("LPST_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                    subjecttypString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If i > 0 Then
                         areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
                         catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
@@ -626,7 +578,6 @@ Public Class MySQLFunctions
 
                     End If
                     areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    SubjectStringOld = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") "
                     textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
                         areaString = ""
@@ -796,7 +747,6 @@ Public Class MySQLFunctions
 
     Public Function HoleObjectID(ByVal SQL As String, ByVal vitem As String) As Integer 'Aufruf z.B.  vwert = HoleObjectID("SELECT CH_Licences FROM CUSTOMERHEADER WHERE CH_ID = " & vcustomerid ,  "CH_Licences")
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
 
@@ -826,7 +776,6 @@ Public Class MySQLFunctions
     End Function
     Public Function HoleString(ByVal SQL As String, ByVal vitem As String) As String 'Aufruf z.B.  vwert = HoleString("SELECT CH_Licences FROM CUSTOMERHEADER WHERE CH_ID = " & vcustomerid ,  "CH_Licences")
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
 
@@ -858,7 +807,6 @@ Public Class MySQLFunctions
     Public Function HoleDouble(ByVal SQL As String, ByVal vitem As String) As Double    'z.B.  vwert = HoleDouble("SELECT CH_KOSTEN FROM CUSTOMERHEADER WHERE CH_ID = " & VKUNID ,  "CH_Kosten")
 
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         HoleDouble = 0.0
@@ -888,7 +836,6 @@ Public Class MySQLFunctions
 
     Public Function HoleSingle(ByVal SQL As String, ByVal vitem As String) As Single    'z.B.  vwert = HoleSingle("SELECT CH_KOSTEN FROM CUSTOMERHEADER WHERE CH_ID = " & VKUNID ,  "CH_Kosten")
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         HoleSingle = 0.0
@@ -919,7 +866,6 @@ Public Class MySQLFunctions
     Public Function HoleAnzahl(ByVal SQL As String) As Integer    'Anzahl als Integer
 
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
         Dim anzahl As Single = 0.0
@@ -957,7 +903,6 @@ Public Class MySQLFunctions
 
     Public Function HoleStringSelectIn(ByVal SQL As String, ByVal spalte As String) As String
         Dim comm As New OleDbCommand
-        Dim da As New OleDbDataAdapter
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
 
