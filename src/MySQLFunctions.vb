@@ -245,22 +245,22 @@ Public Class MySQLFunctions
         Dim comm As New OleDbCommand
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
-        Dim areaStringOld As String
-        Dim textgroupstringOld As String
-        Dim areaString As String
-        Dim catalogstring As String
+        Dim gegenstandStringOld As String
+        Dim gliederungsheaderStringOld As String
+        Dim gegenstandString As String
+        Dim bereichString As String
         Dim textString As String
-        Dim textgroupstring As String
+        Dim gliederungsheaderString As String
         Dim gliederungsstring As String
         Dim seitenstring As String
         Dim seitenzusatz As String
         HoleStringLPDG = ""
-        areaStringOld = ""
-        textgroupstringOld = ""
-        areaString = ""
-        catalogstring = ""
+        gegenstandStringOld = ""
+        gliederungsheaderStringOld = ""
+        gegenstandString = ""
+        bereichString = ""
         textString = ""
-        textgroupstring = ""
+        gliederungsheaderString = ""
         gliederungsstring = ""
         seitenstring = ""
         seitenzusatz = ""
@@ -279,48 +279,48 @@ Public Class MySQLFunctions
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPD_Text").ToString) > 0 Then
                     If i > 0 Then
-                        areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                        If areaString = areaStringOld Then
-                            areaString = ""
+                        gegenstandString = dt.Rows(i)("LPB_Bezeichnung").ToString
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                        If gegenstandString = gegenstandStringOld Then
+                            gegenstandString = ""
                         Else
-                            areaString = vbCrLf & Replace(areaString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
+                            gegenstandString = vbCrLf & Replace(gegenstandString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
                         End If
                         If dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString = dt.Rows(i - 1)("LPSB_Bezeichnung").ToString & dt.Rows(i - 1)("LPST_Bezeichnung").ToString Then
-                            catalogstring = ""
+                            bereichString = ""
                         Else
-                            catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                            bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
                         End If
-                        If textgroupstring = textgroupstringOld Then
-                            textgroupstring = ""
+                        If gliederungsheaderString = gliederungsheaderStringOld Then
+                            gliederungsheaderString = ""
                         Else
-                            textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                            gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                             If Len(seitenstring) > 0 Then seitenstring = seitenstring & ", "
                             seitenstring = seitenstring & dt.Rows(i)("LPD_Seite").ToString
                         End If
                     Else
-                        areaString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                        gegenstandString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                         seitenstring = seitenstring & dt.Rows(i)("LPD_Seite").ToString
                     End If
 
-                    areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                    gegenstandStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
+                    gliederungsheaderStringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
-                        areaString = ""
+                        gegenstandString = ""
                     End If
                     If chkschulstufe = False Then
-                        catalogstring = Replace(catalogstring, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
+                        bereichString = Replace(bereichString, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
                     End If
                     If chkbereich = False Then
-                        catalogstring = ""
+                        bereichString = ""
                     End If
                     gliederungsstring = ""
-                    textgroupstring = AbsatzBindestrichErsetzen(textgroupstring)
-                    If Len(textgroupstring) > 0 Then
-                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(textgroupstring) > 0 Then
+                    gliederungsheaderString = AbsatzBindestrichErsetzen(gliederungsheaderString)
+                    If Len(gliederungsheaderString) > 0 Then
+                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(gliederungsheaderString) > 0 Then
                             seitenzusatz = ""
                             For j = i To dt.Rows.Count - 1
                                 If j < dt.Rows.Count - 1 Then
@@ -337,19 +337,19 @@ Public Class MySQLFunctions
                             If Len(seitenzusatz) > 0 Then
                                 seitenzusatz = "-" & seitenzusatz
                             End If
-                            textgroupstring = Replace(textgroupstring, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
+                            gliederungsheaderString = Replace(gliederungsheaderString, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
                             seitenstring = ""
                         Else
-                            textgroupstring = textgroupstring & vbCrLf
+                            gliederungsheaderString = gliederungsheaderString & vbCrLf
                         End If
                     End If
                     textString = dt.Rows(i)("LPD_Text").ToString
                     textString = AbsatzBindestrichErsetzen(textString)
                     If Not chkgliederungsheader Then
-                        textgroupstring = ""
+                        gliederungsheaderString = ""
                     End If
 
-                    HoleStringLPDG = HoleStringLPDG & areaString & catalogstring & textgroupstring & gliederungsstring & textString
+                    HoleStringLPDG = HoleStringLPDG & gegenstandString & bereichString & gliederungsheaderString & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLPDG = HoleStringLPDG & " (S. " & dt.Rows(i)("LPD_Seite").ToString() & ")"
                     End If
@@ -377,20 +377,20 @@ Public Class MySQLFunctions
         Dim comm As New OleDbCommand
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
-        Dim areaStringOld As String
-        Dim textgroupstringOld As String
-        Dim areaString As String
-        Dim catalogstring As String
+        Dim gegenstandStringOld As String
+        Dim gliederungsheaderStringOld As String
+        Dim gegenstandString As String
+        Dim bereichString As String
         Dim textString As String
-        Dim textgroupstring As String
+        Dim gliederungsheaderString As String
         Dim gliederungsstring As String
         HoleStringLPBL = ""
-        areaStringOld = ""
-        textgroupstringOld = ""
-        areaString = ""
-        catalogstring = ""
+        gegenstandStringOld = ""
+        gliederungsheaderStringOld = ""
+        gegenstandString = ""
+        bereichString = ""
         textString = ""
-        textgroupstring = ""
+        gliederungsheaderString = ""
         gliederungsstring = ""
 
         Dim seitenstring As String
@@ -411,48 +411,48 @@ Public Class MySQLFunctions
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPBA_Text").ToString) > 0 Then
                     If i > 0 Then
-                        areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
-                        If areaString = areaStringOld Then
-                            areaString = ""
+                        gegenstandString = dt.Rows(i)("LPB_Bezeichnung").ToString
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                        If gegenstandString = gegenstandStringOld Then
+                            gegenstandString = ""
                         Else
-                            areaString = vbCrLf & Replace(areaString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
+                            gegenstandString = vbCrLf & Replace(gegenstandString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
                         End If
                         If dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString = dt.Rows(i - 1)("LPSB_Bezeichnung").ToString & dt.Rows(i - 1)("LPST_Bezeichnung").ToString Then
-                            catalogstring = ""
+                            bereichString = ""
                         Else
-                            catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                            bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
                         End If
-                        If textgroupstring = textgroupstringOld Then
-                            textgroupstring = ""
+                        If gliederungsheaderString = gliederungsheaderStringOld Then
+                            gliederungsheaderString = ""
                         Else
-                            textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                            gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                             If Len(seitenstring) > 0 Then seitenstring = seitenstring & ", "
                             seitenstring = seitenstring & dt.Rows(i)("LPBA_Seite").ToString
                         End If
                     Else
-                        areaString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                        gegenstandString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                         seitenstring = seitenstring & dt.Rows(i)("LPBA_Seite").ToString
                     End If
-                    areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                    gegenstandStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
+                    gliederungsheaderStringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
-                        areaString = ""
+                        gegenstandString = ""
                     End If
                     If chkschulstufe = False Then
-                        catalogstring = Replace(catalogstring, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
+                        bereichString = Replace(bereichString, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
                     End If
                     If chkbereich = False Then
-                        catalogstring = ""
+                        bereichString = ""
                     End If
                     gliederungsstring = ""
-                    textgroupstring = AbsatzBindestrichErsetzen(textgroupstring)
+                    gliederungsheaderString = AbsatzBindestrichErsetzen(gliederungsheaderString)
 
-                    If Len(textgroupstring) > 0 Then
-                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(textgroupstring) > 0 Then
+                    If Len(gliederungsheaderString) > 0 Then
+                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(gliederungsheaderString) > 0 Then
                             seitenzusatz = ""
                             For j = i To dt.Rows.Count - 1
                                 If j < dt.Rows.Count - 1 Then
@@ -469,19 +469,19 @@ Public Class MySQLFunctions
                             If Len(seitenzusatz) > 0 Then
                                 seitenzusatz = "-" & seitenzusatz
                             End If
-                            textgroupstring = Replace(textgroupstring, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
+                            gliederungsheaderString = Replace(gliederungsheaderString, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
                             seitenstring = ""
                         Else
-                            textgroupstring = textgroupstring & vbCrLf
+                            gliederungsheaderString = gliederungsheaderString & vbCrLf
                         End If
                     End If
                     textString = dt.Rows(i)("LPBA_Text").ToString
                     textString = AbsatzBindestrichErsetzen(textString)
                     If Not chkgliederungsheader Then
-                        textgroupstring = ""
+                        gliederungsheaderString = ""
                     End If
 
-                    HoleStringLPBL = HoleStringLPBL & areaString & catalogstring & textgroupstring & gliederungsstring & textString
+                    HoleStringLPBL = HoleStringLPBL & gegenstandString & bereichString & gliederungsheaderString & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLPBL = HoleStringLPBL & " (S. " & dt.Rows(i)("LPBA_Seite").ToString() & ")"
                     End If
@@ -509,22 +509,22 @@ Public Class MySQLFunctions
         Dim comm As New OleDbCommand
         Dim dr As OleDbDataReader
         Dim dt As New DataTable
-        Dim areaStringOld As String
-        Dim textgroupstringOld As String
-        Dim areaString As String
-        Dim catalogstring As String
+        Dim gegenstandStringOld As String
+        Dim gliederungsheaderStringOld As String
+        Dim gegenstandString As String
+        Dim bereichString As String
         Dim textString As String
-        Dim textgroupstring As String
+        Dim gliederungsheaderString As String
         Dim gliederungsstring As String
         Dim seitenstring As String
         Dim seitenzusatz As String
         HoleStringLP = ""
-        areaStringOld = ""
-        textgroupstringOld = ""
-        areaString = ""
-        catalogstring = ""
+        gegenstandStringOld = ""
+        gliederungsheaderStringOld = ""
+        gegenstandString = ""
+        bereichString = ""
         textString = ""
-        textgroupstring = ""
+        gliederungsheaderString = ""
         gliederungsstring = ""
         seitenstring = ""
         seitenzusatz = ""
@@ -543,57 +543,57 @@ Public Class MySQLFunctions
             For i As Integer = 0 To dt.Rows.Count - 1
                 If Len(dt.Rows(i)("LPGT_Text").ToString) > 0 Then
                     If i > 0 Then
-                        areaString = dt.Rows(i)("LPB_Bezeichnung").ToString
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                        gegenstandString = dt.Rows(i)("LPB_Bezeichnung").ToString
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
 
-                        If areaString = areaStringOld Then
-                            areaString = ""
+                        If gegenstandString = gegenstandStringOld Then
+                            gegenstandString = ""
                         Else
-                            areaString = vbCrLf & Replace(areaString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
+                            gegenstandString = vbCrLf & Replace(gegenstandString, dt.Rows(i)("LPST_Bezeichnung").ToString, "") & vbCrLf & vbCrLf
                         End If
                         If dt.Rows(i)("LPSB_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString = dt.Rows(i - 1)("LPSB_Bezeichnung").ToString & dt.Rows(i - 1)("LPST_Bezeichnung").ToString Then
-                            catalogstring = ""
+                            bereichString = ""
                         Else
-                            catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                            bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
                             If Len(seitenstring) > 0 And suchArt = "BISTA" Then
                                 seitenstring = seitenstring & ", "
                             End If
                             If suchArt = "BISTA" Then seitenstring = seitenstring & dt.Rows(i)("LPGT_Seite").ToString
                         End If
-                        If textgroupstring = textgroupstringOld Then
-                            textgroupstring = ""
+                        If gliederungsheaderString = gliederungsheaderStringOld Then
+                            gliederungsheaderString = ""
                         Else
-                            textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                            gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                             If Len(seitenstring) > 0 And (suchArt = "LP" Or suchArt = "LPV" Or suchArt = "ASO") Then
                                 seitenstring = seitenstring & ", "
                             End If
                             If (suchArt = "LP" Or suchArt = "LPV" Or suchArt = "ASO") Then seitenstring = seitenstring & dt.Rows(i)("LPGT_Seite").ToString
                         End If
                     Else
-                        areaString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
-                        catalogstring = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
-                        textgroupstring = dt.Rows(i)("LPG_Bezeichnung").ToString
+                        gegenstandString = vbCrLf & dt.Rows(i)("LPB_Bezeichnung").ToString & vbCrLf & vbCrLf
+                        bereichString = dt.Rows(i)("LPSB_Bezeichnung").ToString & " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") " & vbCrLf
+                        gliederungsheaderString = dt.Rows(i)("LPG_Bezeichnung").ToString
                         seitenstring = seitenstring & dt.Rows(i)("LPGT_Seite").ToString
 
                     End If
-                    areaStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
-                    textgroupstringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
+                    gegenstandStringOld = dt.Rows(i)("LPB_Bezeichnung").ToString
+                    gliederungsheaderStringOld = dt.Rows(i)("LPG_Bezeichnung").ToString & dt.Rows(i)("LPST_Bezeichnung").ToString
                     If chkgegenstand = False Then
-                        areaString = ""
+                        gegenstandString = ""
                     End If
-                    If (Not chkschulstufe) Or suchArt = "BISTA" Or InStr(catalogstring, "§") > 0 Then
-                        catalogstring = Replace(catalogstring, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
+                    If (Not chkschulstufe) Or suchArt = "BISTA" Or InStr(bereichString, "§") > 0 Then
+                        bereichString = Replace(bereichString, " (" & dt.Rows(i)("LPST_Bezeichnung").ToString() & ") ", "")
                     End If
-                    If suchArt = "BISTA" And Len(catalogstring) > 0 Then
+                    If suchArt = "BISTA" And Len(bereichString) > 0 Then
                         If dt.Rows(i)("LPB_Bezeichnung").ToString = "Mathematik" Then
-                            catalogstring = "Kompetenzbereich: " & dt.Rows(i)("LPSB_Kuerzel").ToString & " " & catalogstring
+                            bereichString = "Kompetenzbereich: " & dt.Rows(i)("LPSB_Kuerzel").ToString & " " & bereichString
                         Else
-                            catalogstring = "Kompetenzbereich: " & catalogstring
+                            bereichString = "Kompetenzbereich: " & bereichString
                         End If
                     End If
                     If chkbereich = False Then
-                        catalogstring = ""
+                        bereichString = ""
                     End If
                     If Not chkgliederungstext Then
                         gliederungsstring = ""
@@ -607,13 +607,13 @@ Public Class MySQLFunctions
                         gliederungsstring = AbsatzBindestrichErsetzen(gliederungsstring)
                     End If
 
-                    If suchArt = "BISTA" And textgroupstring = "" Then gliederungsstring = ""
+                    If suchArt = "BISTA" And gliederungsheaderString = "" Then gliederungsstring = ""
                     If suchArt = "BISTA" And Len(gliederungsstring) > 0 Then gliederungsstring = ". " & gliederungsstring & vbCrLf
 
-                    textgroupstring = AbsatzBindestrichErsetzen(textgroupstring)
+                    gliederungsheaderString = AbsatzBindestrichErsetzen(gliederungsheaderString)
 
-                    If (suchArt = "LP" Or suchArt = "LPV" Or suchArt = "ASO") And Len(textgroupstring) > 0 Then
-                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(textgroupstring) > 0 Then
+                    If (suchArt = "LP" Or suchArt = "LPV" Or suchArt = "ASO") And Len(gliederungsheaderString) > 0 Then
+                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(gliederungsheaderString) > 0 Then
                             seitenzusatz = ""
                             For j = i To dt.Rows.Count - 1
                                 If j < dt.Rows.Count - 1 Then
@@ -630,16 +630,16 @@ Public Class MySQLFunctions
                             If Len(seitenzusatz) > 0 Then
                                 seitenzusatz = "-" & seitenzusatz
                             End If
-                            textgroupstring = Replace(textgroupstring, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
+                            gliederungsheaderString = Replace(gliederungsheaderString, ":", "") & " (S." & seitenstring & seitenzusatz & "):" & vbCrLf
                             seitenstring = ""
                         Else
-                            textgroupstring = textgroupstring & vbCrLf
+                            gliederungsheaderString = gliederungsheaderString & vbCrLf
                         End If
                     End If
 
                     ' Seitenverweis bei Bildungsstandards ausgeben
-                    If suchArt = "BISTA" And Len(catalogstring) > 0 Then
-                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(catalogstring) > 0 Then
+                    If suchArt = "BISTA" And Len(bereichString) > 0 Then
+                        If chkseitenverweisue And Len(seitenstring) > 0 And Len(bereichString) > 0 Then
                             seitenzusatz = ""
                             For j = i To dt.Rows.Count - 1
                                 If j < dt.Rows.Count - 1 Then
@@ -656,7 +656,7 @@ Public Class MySQLFunctions
                             If Len(seitenzusatz) > 0 Then
                                 seitenzusatz = "-" & seitenzusatz
                             End If
-                            catalogstring = Replace(Replace(catalogstring, vbCr, ""), vbLf, "") & " (S." & seitenstring & seitenzusatz & ")" & vbCrLf
+                            bereichString = Replace(Replace(bereichString, vbCr, ""), vbLf, "") & " (S." & seitenstring & seitenzusatz & ")" & vbCrLf
                             seitenstring = ""
                         End If
                     End If
@@ -665,14 +665,14 @@ Public Class MySQLFunctions
                     textString = AbsatzBindestrichErsetzen(textString)
                     If suchArt = "BISTA" Then textString = "- " & textString
                     If Not chkgliederungsheader Then
-                        textgroupstring = ""
+                        gliederungsheaderString = ""
                     End If
 
-                    If InStr(textgroupstring, "§") > 0 Then
-                        textgroupstring = textgroupstring & vbCrLf
+                    If InStr(gliederungsheaderString, "§") > 0 Then
+                        gliederungsheaderString = gliederungsheaderString & vbCrLf
                     End If
 
-                    HoleStringLP = HoleStringLP & areaString & catalogstring & textgroupstring & gliederungsstring & textString
+                    HoleStringLP = HoleStringLP & gegenstandString & bereichString & gliederungsheaderString & gliederungsstring & textString
                     If chkseitenverweis = True Then
                         HoleStringLP = HoleStringLP & " (S. " & dt.Rows(i)("LPGT_Seite").ToString() & ")"
                     End If
