@@ -9,8 +9,8 @@ Public Class FormStart
         Dim MySQLFunctions As New MySQLFunctions
         MySQLFunctions.CheckVersion()
 
-        Me.lblTitel.Text = My.Application.Info.Title.ToString & " V" & Mid(My.Application.Info.Version.ToString, 1, 3)
-        Me.lblPCName.Text = "PC-Name: " & My.Computer.Name.ToString
+        Me.lblTitel.Text = My.Application.Info.Title & " V" & Mid(My.Application.Info.Version.ToString, 1, 3)
+        Me.lblPCName.Text = "PC-Name: " & My.Computer.Name
         If codePC = 0 Then
             Me.lblVersion.Text = "Demoversion"
         End If

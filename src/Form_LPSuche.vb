@@ -38,11 +38,11 @@ Public Class Form_LPSuche
 
         Dim statusInfo As String
         statusInfo = Mid(My.Application.Info.Version.ToString, 1, 3) & " für: "
-        statusInfo = statusInfo & My.Computer.Name.ToString
+        statusInfo = statusInfo & My.Computer.Name
         If codePC = 0 Then
             statusInfo = statusInfo & " (Demoversion)"
         End If
-        Me.ToolStripStatusLabel1.Text = My.Application.Info.Title.ToString & " V" & statusInfo
+        Me.ToolStripStatusLabel1.Text = My.Application.Info.Title & " V" & statusInfo
 
     End Sub
 
@@ -62,7 +62,7 @@ Public Class Form_LPSuche
             strWarnung = strWarnung & "Ihren Lizenzschlüssel erhalten Sie unter Angabe des PC-Namens unter: " & vbCrLf & vbCrLf
             strWarnung = strWarnung & "lizenz@lehrplan-info.example" & vbCrLf & vbCrLf
             strWarnung = strWarnung & "Der Preis für die Vollversion beträgt: " & vPreis & vbCrLf & vbCrLf
-            strWarnung = strWarnung & "Ihr PC-Name lautet " & My.Computer.Name.ToString & ". Sie finden ihn auch in der Statusleiste des Programms." & vbCrLf
+            strWarnung = strWarnung & "Ihr PC-Name lautet " & My.Computer.Name & ". Sie finden ihn auch in der Statusleiste des Programms." & vbCrLf
 
             MessageBox.Show(strWarnung, "Info")
         Else
@@ -624,8 +624,8 @@ Public Class Form_LPSuche
         Dim strResult As String = ""
         suchText = txtSearchText.Text
         strSQL0 = "SELECT * FROM LP_GLIEDERUNGTEXT WHERE LPGT_TEXT LIKE '%" & _
-            suchText.ToString & "%' or LPGT_TEXTGRUPPE LIKE '%" & _
-            suchText.ToString & "%'"
+            suchText & "%' or LPGT_TEXTGRUPPE LIKE '%" & _
+            suchText & "%'"
 
         strSQL1 = ""
         ' A value of 0 means "no filter". The >0 conditions keep the same clause shape, so the
@@ -793,10 +793,10 @@ Public Class Form_LPSuche
         If Microsoft.VisualBasic.Len(strResult) = 0 Then
             strResult = vbCrLf & "Leider keine Ergebnisse gefunden!" & vbCrLf
             strResult = strResult & "Ändern Sie die Suchbegriffe und/oder den Suchoperator!"
-            txtResult.Text = strResult.ToString
+            txtResult.Text = strResult
             txtResult.ForeColor = System.Drawing.Color.Red
         Else
-            txtResult.Text = strResult.ToString & vbCrLf & vbCrLf & sqlPublikation & "-Bezug: " & strBezug.ToString
+            txtResult.Text = strResult & vbCrLf & vbCrLf & sqlPublikation & "-Bezug: " & strBezug
             txtResult.ForeColor = System.Drawing.Color.Black
         End If
     End Sub

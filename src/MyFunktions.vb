@@ -5,9 +5,9 @@ Public Class MyFunktions
     ''' limit.
     ''' </summary>
     Public Function CheckPflichtTextBox(ByVal tb As TextBox, ByVal answer As String, Optional ByVal laenge As Integer = 0) As Boolean
-        If tb.Text.ToString.Length > 0 Then
+        If tb.Text.Length > 0 Then
             If laenge > 0 Then
-                If tb.Text.ToString.Length > laenge Then
+                If tb.Text.Length > laenge Then
                     MessageBox.Show("Maximale Zeichenlänge von  " & laenge & " überschritten!", "Fehlende Eingabe")
                     tb.Focus()
                     tb.SelectAll()
@@ -73,7 +73,7 @@ Public Class MyFunktions
     End Function
     Public Sub ReplaceZahlText(ByVal tb As TextBox)
         Dim str As String
-        str = tb.Text.ToString
+        str = tb.Text
         ' Every dot becomes a comma, so "3.5" turns into the German "3,5".
         str = Replace(str, ".", ",")
         tb.Text = str

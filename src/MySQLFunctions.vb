@@ -715,9 +715,9 @@ Public Class MySQLFunctions
             End If
 
             If (ascif > 96 And ascif < 123) And (ascii > 96 And ascii < 123) Or ascii = 233 Or ascif = 233 Then
-                text = Mid(text, 1, a - 1).ToString & Mid(text, a + 1).ToString
+                text = Mid(text, 1, a - 1) & Mid(text, a + 1)
             Else
-                text = Mid(text, 1, a - 1).ToString & "#" & Mid(text, a + 1).ToString
+                text = Mid(text, 1, a - 1) & "#" & Mid(text, a + 1)
             End If
             a = InStr(text, "-")
         End While
@@ -922,7 +922,7 @@ Public Class MySQLFunctions
                     HoleStringSelectIn = HoleStringSelectIn & dt.Rows(i)(spalte).ToString & ","
                 End If
             Next
-            If Len(HoleStringSelectIn) > 0 Then HoleStringSelectIn = Mid(HoleStringSelectIn, 1, Len(HoleStringSelectIn) - 1).ToString
+            If Len(HoleStringSelectIn) > 0 Then HoleStringSelectIn = Mid(HoleStringSelectIn, 1, Len(HoleStringSelectIn) - 1)
         Catch ex As Exception
             HoleStringSelectIn = ""
 
